@@ -8,9 +8,7 @@ Public Class CertificateX509
 
     'OBTIENE EL CERTIFICADO CON SU CLAVE PRIVADA DE UN ARCHIVO PKCS#12 SIN CONTRASEÑA
     Public Shared Function ObtenerCertificadoArchivo(ByVal argArchivo As String) As X509Certificate2
-        Dim objCert As New X509Certificate2
-        objCert.Import(IO.File.ReadAllBytes(argArchivo))
-        Return objCert
+        Return New X509Certificate2(IO.File.ReadAllBytes(argArchivo))
     End Function
 
     'FIRMA EL MENSAJE EN UN CMS SIGNEDDATA CON EL CONTENIDO Y EL CERTIFICADO FIRMANTE INCLUIDOS

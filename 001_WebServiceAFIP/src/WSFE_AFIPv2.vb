@@ -200,10 +200,10 @@ Public Class WSFE_AFIPv2
             oError.strErrOri = "WSFEX_AFIP.FE_CAESolicitar()"
             ' Only the first service error is copied; any further entries in Errors are not
             ' returned.
-            oError.strErrDet = objRespuesta.Errors.Item(0).Msg
+            oError.strErrDet = objRespuesta.Errors(0).Msg
             ' intErrCod is set only on this path, so errors raised locally leave it at its
             ' default.
-            oError.intErrCod = objRespuesta.Errors.Item(0).Code
+            oError.intErrCod = objRespuesta.Errors(0).Code
             oError.strErrOper = "OBTENCION CAE"
 
             'DEVUELVO EL ERROR
@@ -314,8 +314,8 @@ Public Class WSFE_AFIPv2
             oError.strErrDsc = "INCONVENIENTE DEVOLUCION METODO"
             oError.strErrOri = "WSFE_AFIP.FE_CompConsultar()"
             ' As in the other functions, only the first service error is reported.
-            oError.strErrDet = objRespuesta.Errors.Item(0).Msg
-            oError.intErrCod = objRespuesta.Errors.Item(0).Code
+            oError.strErrDet = objRespuesta.Errors(0).Msg
+            oError.intErrCod = objRespuesta.Errors(0).Code
             oError.strErrOper = "CONSULTA DATOS COMPROBANTE YA EMITIDO"
 
             'DEVUELVO EL ERROR
@@ -398,8 +398,8 @@ Public Class WSFE_AFIPv2
             'LE INDICO LAS PROPIEDADES
             oError.strErrDsc = "INCONVENIENTE DEVOLUCION METODO"
             oError.strErrOri = "WSFE_AFIP.FE_ParamGetPtosVenta()"
-            oError.strErrDet = objRespuesta.Errors.Item(0).Msg
-            oError.intErrCod = objRespuesta.Errors.Item(0).Code
+            oError.strErrDet = objRespuesta.Errors(0).Msg
+            oError.intErrCod = objRespuesta.Errors(0).Code
             oError.strErrOper = "CONSULTA PUNTOS DE VENTAS ASIGNADO"
 
             'DEVUELVO EL ERROR
@@ -488,8 +488,8 @@ Public Class WSFE_AFIPv2
             'LE INDICO LAS PROPIEDADES
             oError.strErrDsc = "INCONVENIENTE DEVOLUCION METODO"
             oError.strErrOri = "WSFE_AFIP.FE_CompUltimoAutorizado()"
-            oError.strErrDet = objRespuesta.Errors.Item(0).Msg
-            oError.intErrCod = objRespuesta.Errors.Item(0).Code
+            oError.strErrDet = objRespuesta.Errors(0).Msg
+            oError.intErrCod = objRespuesta.Errors(0).Code
             oError.strErrOper = "CONSULTA ULTIMO COMPROBANTE TRAMITADO"
 
             'DEVUELVO EL ERROR
@@ -605,10 +605,10 @@ Public Class WSFE_AFIPv2
             'LE INDICO LAS PROPIEDADES
             oError.strErrDsc = "INCONVENIENTE DEVOLUCION METODO"
             oError.strErrOri = "WSFE_AFIP.FE_ParamGetTiposCbte()"
-            oError.strErrDet = objRespuesta.Errors.Item(0).Msg
+            oError.strErrDet = objRespuesta.Errors(0).Msg
             ' The service error code is copied so the caller can tell service errors apart by
             ' number.
-            oError.intErrCod = objRespuesta.Errors.Item(0).Code
+            oError.intErrCod = objRespuesta.Errors(0).Code
             oError.strErrOper = "CONSULTA TIPOS DE COMPROBANTES"
 
             'DEVUELVO EL ERROR

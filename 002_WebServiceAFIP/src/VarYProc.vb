@@ -21,13 +21,6 @@ Module VarYProc
     Public CUITEmp As String
     Public Rfc_cbu As String
 
-    'Variables utilizadas para el popup calendar
-    Public Structure POINTAPI
-        Dim x As Int32
-        Dim y As Int32
-    End Structure
-    Declare Function GetCursorPos Lib "user32" (ByRef lpPoint As POINTAPI) As Int32
-
     Function CompletaCeros(ByVal argNro As String, ByVal argCant1 As Integer, ByVal argCant2 As Integer) As Object
         Return Mid(argNro, 1, argCant1).Trim.PadLeft(argCant1, "0") + IIf(Mid(argNro, argCant1 + 2, argCant2).Trim <> "", Mid(argNro, argCant1 + 2, argCant2).Trim.PadLeft(argCant2, "0"), "")
     End Function

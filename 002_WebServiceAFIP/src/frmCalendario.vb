@@ -1,10 +1,7 @@
 Public Class frmCalendario
     Private Sub frmCalendario_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim pPos As POINTAPI = New POINTAPI
-
         ' Popup's top-left goes at the screen cursor.
-        GetCursorPos(pPos)
-        Me.Location = New Point(pPos.x, pPos.y)
+        Me.Location = Cursor.Position
     End Sub
 
     Private Sub mcCal_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles mcCal.DateSelected

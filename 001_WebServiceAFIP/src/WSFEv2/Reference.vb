@@ -196,8 +196,8 @@ Namespace WSFEv2
     Public Class FECAEResponse
         Public Property FeCabResp As FECAECabResponse
         Public Property FeDetResp As FECAEDetResponse()
-        Public Property Events As System.Collections.Generic.List(Of Evt)
-        Public Property Errors As System.Collections.Generic.List(Of Err)
+        Public Property Events As Evt()
+        Public Property Errors As Err()
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.34209"), _
@@ -302,8 +302,8 @@ Namespace WSFEv2
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ar.gov.afip.dif.FEV1/")> _
     Public Class FECompConsultaResponse
         Public Property ResultGet As FECompConsResponse
-        Public Property Errors As System.Collections.Generic.List(Of Err)
-        Public Property Events As System.Collections.Generic.List(Of Evt)
+        Public Property Errors As Err()
+        Public Property Events As Evt()
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.34209"), _
@@ -331,8 +331,8 @@ Namespace WSFEv2
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ar.gov.afip.dif.FEV1/")> _
     Public Class FEPtoVentaResponse
         Public Property ResultGet As PtoVenta()
-        Public Property Errors As System.Collections.Generic.List(Of Err)
-        Public Property Events As System.Collections.Generic.List(Of Evt)
+        Public Property Errors As Err()
+        Public Property Events As Evt()
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.34209"), _
@@ -356,8 +356,8 @@ Namespace WSFEv2
         Public Property PtoVta As Integer
         Public Property CbteTipo As Integer
         Public Property CbteNro As Integer
-        Public Property Errors As System.Collections.Generic.List(Of Err)
-        Public Property Events As System.Collections.Generic.List(Of Evt)
+        Public Property Errors As Err()
+        Public Property Events As Evt()
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.34209"), _
@@ -387,8 +387,8 @@ Namespace WSFEv2
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://ar.gov.afip.dif.FEV1/")> _
     Public Class CbteTipoResponse
         Public Property ResultGet As CbteTipo()
-        Public Property Errors As System.Collections.Generic.List(Of Err)
-        Public Property Events As System.Collections.Generic.List(Of Evt)
+        Public Property Errors As Err()
+        Public Property Events As Evt()
     End Class
 
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.34209"), _
