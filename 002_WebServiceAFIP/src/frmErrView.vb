@@ -60,8 +60,18 @@ Public Class frmErrView
         dgv = sender
         dgv.ClearSelection()
 
-        lbA.Text = trm_ok
-        lbR.Text = trm_nook
+        ' Counted from the rows: CellFormatting runs once per cell and paint, and Mono raises this
+        ' event before the first paint.
+        lbA.Text = dt.Tables("TramCaeDet").Select("resultado = 'A'").Length
+        lbR.Text = dt.Tables("TramCaeDet").Select("resultado <> 'A'").Length
+    End Sub
+
+    Private Sub frmErrView_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        ' Mono selects the first row after DataBindingComplete and repaints no cell whose Style
+        ' changes: one paint here lets CellFormatting set the colours, the next one shows them.
+        grdTrm.ClearSelection()
+        grdTrm.Refresh()
+        grdTrm.Invalidate()
     End Sub
 
 

@@ -644,6 +644,7 @@ Public Class frmFEAuthRequest
                 Else
                     'Concatena el mensaje de rechazo
                     Ws_HayRechazo = True
+                    Ws_TramErrDesc = ""
 
                     If Not ResFV2.FeDetResp(I).Observaciones Is Nothing Then
                         For II = 0 To ResFV2.FeDetResp(I).Observaciones.Length - 1

@@ -153,10 +153,10 @@ Public Class frmFEReproceso
     Private Sub mtbNroCompIni_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles mtbNroCompIni.LostFocus
         mtbNroCompIni.Text = IIf(mtbNroCompIni.Text.Trim <> "-", VarYProc.CompletaCeros(mtbNroCompIni.Text, 4, 8), "")
     End Sub
-    Private Sub mtbNroCompIni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mtbNroCompIni.KeyPress
+    Private Sub mtbNroCompIni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mtbNroCompIni.KeyDown
         ' Typing "-" reformats the text and puts the caret at position 5, the first digit after
-        ' the dash.
-        If e.KeyChar = "-" Then
+        ' the dash. KeyDown, since Mono's MaskedTextBox raises no KeyPress.
+        If e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
             mtbNroCompIni.Text = VarYProc.CompletaCeros(mtbNroCompIni.Text, 4, 8)
             mtbNroCompIni.SelectionStart = 5
         End If

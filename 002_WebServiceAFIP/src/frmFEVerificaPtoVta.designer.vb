@@ -81,7 +81,7 @@ Partial Class frmFEVerificaPtoVta
         Me.lvPtosVta.Name = "lvPtosVta"
         Me.lvPtosVta.Size = New System.Drawing.Size(533, 142)
         Me.lvPtosVta.TabIndex = 71
-        Me.lvPtosVta.TileSize = New System.Drawing.Size(250, 18)
+        Me.lvPtosVta.TileSize = New System.Drawing.Size(520, 18)
         Me.lvPtosVta.UseCompatibleStateImageBehavior = False
         Me.lvPtosVta.View = System.Windows.Forms.View.Tile
         '
