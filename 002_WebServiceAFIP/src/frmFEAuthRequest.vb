@@ -62,8 +62,8 @@ Public Class frmFEAuthRequest
         fCondicion = ".T."
     End Sub
 
-    Private Sub mtbNroCompIni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mtbNroCompIni.KeyPress
-        If e.KeyChar = "-" Then
+    Private Sub mtbNroCompIni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mtbNroCompIni.KeyDown
+        If e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
             mtbNroCompIni.Text = VarYProc.CompletaCeros(mtbNroCompIni.Text, 4, 8)
             mtbNroCompIni.SelectionStart = 5
         End If
@@ -73,8 +73,8 @@ Public Class frmFEAuthRequest
         mtbNroCompIni.Text = IIf(mtbNroCompIni.Text.Trim() <> "-", VarYProc.CompletaCeros(mtbNroCompIni.Text, 4, 8), "")
     End Sub
 
-    Private Sub mtbNroCompFin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mtbNroCompFin.KeyPress
-        If e.KeyChar = "-" Then
+    Private Sub mtbNroCompFin_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mtbNroCompFin.KeyDown
+        If e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
             mtbNroCompFin.Text = VarYProc.CompletaCeros(mtbNroCompFin.Text, 4, 8)
             mtbNroCompFin.SelectionStart = 5
         End If
@@ -84,8 +84,8 @@ Public Class frmFEAuthRequest
         mtbNroCompFin.Text = IIf(mtbNroCompFin.Text.Trim() <> "-", VarYProc.CompletaCeros(mtbNroCompFin.Text, 4, 8), "")
     End Sub
 
-    Private Sub mtbPeriodoIni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mtbPeriodoIni.KeyPress
-        If e.KeyChar = "-" Then
+    Private Sub mtbPeriodoIni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mtbPeriodoIni.KeyDown
+        If e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
             mtbPeriodoIni.Text = VarYProc.CompletaCeros(mtbPeriodoIni.Text, 2, 4)
             mtbPeriodoIni.SelectionStart = 3
         End If
@@ -95,8 +95,8 @@ Public Class frmFEAuthRequest
         mtbPeriodoIni.Text = IIf(mtbPeriodoIni.Text.Trim() <> "-", VarYProc.CompletaCeros(mtbPeriodoIni.Text, 2, 4), "")
     End Sub
 
-    Private Sub mtbPeriodoFin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles mtbPeriodoFin.KeyPress
-        If e.KeyChar = "-" Then
+    Private Sub mtbPeriodoFin_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles mtbPeriodoFin.KeyDown
+        If e.KeyCode = Keys.OemMinus Or e.KeyCode = Keys.Subtract Then
             mtbPeriodoFin.Text = VarYProc.CompletaCeros(mtbPeriodoFin.Text, 2, 4)
             mtbPeriodoFin.SelectionStart = 3
         End If
