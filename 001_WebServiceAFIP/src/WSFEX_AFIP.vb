@@ -126,7 +126,7 @@ Public Class WSFEX_AFIP
                     Dim WsError As New WsError
                     WsError.strErrDsc = "INCONVENIENTE INICIALIZACION ITEMS"
                     WsError.strErrOri = "WSFEX_AFIP.FEX_Autorize()"
-                    WsError.strErrDet = "COMPROBANTE NRO. : " & CmpRequest.Punto_vta.ToString & "-" & CmpRequest.Cbte_nro.ToString & vbNewLine & "ITEM: " & itm.Pro_ds.ToString & vbNewLine & ex.Message.ToUpper
+                    WsError.strErrDet = "COMPROBANTE NRO. : " & CmpRequest.Punto_vta.ToString & "-" & CmpRequest.Cbte_nro.ToString & vbNewLine & "ITEM: " & itm?.Pro_ds.ToString & vbNewLine & ex.Message.ToUpper
                     WsError.strErrOper = "OBTENCION CAE"
                     Return WsError
                 End Try
@@ -159,8 +159,8 @@ Public Class WSFEX_AFIP
                     Dim WsError As New WsError
                     WsError.strErrDsc = "INCONVENIENTE INICIALIZACION COMPROBANTES ASOCIADOS"
                     WsError.strErrOri = "WSFEX_AFIP.FEX_Autorize()"
-                    WsError.strErrDet = "COMPROBANTE NRO. : " & CmpRequest.Punto_vta.ToString & "-" & CmpRequest.Cbte_nro.ToString & vbNewLine & "TIPO COMP. ASOC.: " & cpsAsoc.CBte_tipo.ToString & vbNewLine & "PUNTO DE VENTA COMP. ASOC.: " & cpsAsoc.Cbte_punto_vta.ToString _
-                        & vbNewLine & "NRO. COMP. ASOC.: " & cpsAsoc.Cbte_nro.ToString & vbNewLine & ex.Message.ToUpper
+                    WsError.strErrDet = "COMPROBANTE NRO. : " & CmpRequest.Punto_vta.ToString & "-" & CmpRequest.Cbte_nro.ToString & vbNewLine & "TIPO COMP. ASOC.: " & cpsAsoc?.CBte_tipo.ToString & vbNewLine & "PUNTO DE VENTA COMP. ASOC.: " & cpsAsoc?.Cbte_punto_vta.ToString _
+                        & vbNewLine & "NRO. COMP. ASOC.: " & cpsAsoc?.Cbte_nro.ToString & vbNewLine & ex.Message.ToUpper
                     WsError.strErrOper = "OBTENCION CAE"
                     Return WsError
                 End Try
@@ -183,8 +183,7 @@ Public Class WSFEX_AFIP
                     Dim WsError As New WsError
                     WsError.strErrDsc = "INCONVENIENTE INICIALIZACION PERMISOS"
                     WsError.strErrOri = "WSFEX_AFIP.FEX_Autorize()"
-                    WsError.strErrDet = "ID PERMISO: " & prmsos.Id_permiso.ToString & vbNewLine & "PERMISO " & prmsos.Dst_merc.ToString & vbNewLine & ex.Message.ToUpper
-                    WsError.strErrDet = ex.Message.ToUpper
+                    WsError.strErrDet = "ID PERMISO: " & prmsos?.Id_permiso.ToString & vbNewLine & "PERMISO " & prmsos?.Dst_merc.ToString & vbNewLine & ex.Message.ToUpper
                     WsError.strErrOper = "OBTENCION CAE"
                     Return WsError
                 End Try

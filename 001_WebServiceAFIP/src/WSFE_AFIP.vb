@@ -123,7 +123,7 @@ Public Class WSFE_AFIP
                             Dim objWsError As New WsError
                             objWsError.strErrDsc = "INCONVENIENTE INICIALIZACION COMPROBANTE"
                             objWsError.strErrOri = "WSFE_AFIP.FE_AutRequest"
-                            objWsError.strErrDet = "COMPROBANTE: " & objFEDetR.tipo_cbte.ToString & "-" & ex.Message.ToUpper
+                            objWsError.strErrDet = "COMPROBANTE: " & objFEDetR?.tipo_cbte.ToString & "-" & ex.Message.ToUpper
                             objWsError.strErrOper = "OBTENCION CAE"
                             Return objWsError
                         End Try

@@ -22,6 +22,7 @@ Public Class frmEligeOpc
         End If
         If Not ConectaDB(PathGes & "bases\correo.dbc") Then
             Close()
+            Exit Sub
         End If
 
         ' The command and the adapter share HandCon, so both must be set before ActTable runs.
@@ -130,6 +131,7 @@ Public Class frmEligeOpc
             ' When the configuration is incomplete, the manual check is disabled as well, because
             ' these settings are read only once, when the form loads.
             cmdCompServer.Enabled = False
+            tmrServerState.Enabled = False
             MessageBox.Show("Atención, se detectaron los siguientes inconvenientes de configuración: " & Chr(10) & Chr(13) & Chr(13) & Err, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -191,9 +193,10 @@ Public Class frmEligeOpc
     Private Sub frmEligeOpc_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         ' Run one check right away so the status shows on opening. The timer only fires after its
-        ' 150000 ms interval (2.5 minutes), so it is enabled only after this first check.
+        ' 150000 ms interval (2.5 minutes), so it is enabled only after this first check, and only
+        ' when the configuration is complete.
         tmrServerState_Tick(Me, New System.EventArgs())
 
-        tmrServerState.Enabled = True
+        tmrServerState.Enabled = cmdCompServer.Enabled
     End Sub
 End Class

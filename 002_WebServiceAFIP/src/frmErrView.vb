@@ -43,7 +43,7 @@ Public Class frmErrView
     Private Sub grdTrm_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles grdTrm.CellFormatting
         ' Any value other than "A", including an empty cell, is coloured red and tooltipped as
         ' rejected.
-        If grdTrm.Rows(e.RowIndex).Cells("Resultado").Value = "A" Then
+        If Convert.ToString(grdTrm.Rows(e.RowIndex).Cells("Resultado").Value) = "A" Then
             grdTrm.Rows(e.RowIndex).Cells("Resultado").Style.ForeColor = Color.Green
             grdTrm.Rows(e.RowIndex).Cells("Resultado").ToolTipText = "TRAMITADA CON EXITO"
             trm_ok += 1
@@ -63,7 +63,7 @@ Public Class frmErrView
         ' Counted from the rows: CellFormatting runs once per cell and paint, and Mono raises this
         ' event before the first paint.
         lbA.Text = dt.Tables("TramCaeDet").Select("resultado = 'A'").Length
-        lbR.Text = dt.Tables("TramCaeDet").Select("resultado <> 'A'").Length
+        lbR.Text = dt.Tables("TramCaeDet").Select("ISNULL(resultado, '') <> 'A'").Length
     End Sub
 
     Private Sub frmErrView_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown

@@ -147,8 +147,8 @@ Public Class frmFEAuthRequest
         fCondicion += IIf(mtbNroCompFin.Text.Replace("-", "").Trim() <> "", " AND comp_vta.nro_comp <= '" + mtbNroCompFin.Text + "'", "")
 
         '\\ periodo
-        fCondicion += IIf(mtbPeriodoIni.Text.Replace("-", "").Trim() <> "", " AND comp_vta.per_impu >= '" + mtbPeriodoIni.Text + "'", "")
-        fCondicion += IIf(mtbPeriodoFin.Text.Replace("-", "").Trim() <> "", " AND comp_vta.per_impu <= '" + mtbPeriodoFin.Text + "'", "")
+        fCondicion += IIf(mtbPeriodoIni.Text.Replace("-", "").Trim() <> "", " AND SUBSTR(comp_vta.per_impu, 4, 4) + SUBSTR(comp_vta.per_impu, 1, 2) >= '" + Mid(mtbPeriodoIni.Text, 4) + Mid(mtbPeriodoIni.Text, 1, 2) + "'", "")
+        fCondicion += IIf(mtbPeriodoFin.Text.Replace("-", "").Trim() <> "", " AND SUBSTR(comp_vta.per_impu, 4, 4) + SUBSTR(comp_vta.per_impu, 1, 2) <= '" + Mid(mtbPeriodoFin.Text, 4) + Mid(mtbPeriodoFin.Text, 1, 2) + "'", "")
 
 
         'Trae los datos

@@ -44,6 +44,7 @@ Public Class ProgramaTests
                                        f.DialogResult = DialogResult.OK
                                    Next
                                End Sub
+        AddHandler Application.ThreadException, Sub(s, e) Mensajes.Add("Excepción|" & e.Exception.Message)
         Try
             GetType(ProgramaTests).GetMethod(Environment.GetEnvironmentVariable("PRUEBA")).Invoke(New ProgramaTests, Nothing)
             Environment.Exit(0)
@@ -131,6 +132,18 @@ Public Class ProgramaTests
     End Sub
 
     <Fact>
+    Public Sub Inicio_SinBaseAvisaYCierra()
+        If Padre() Then Return
+        File.Delete(Command() & "bases/correo.dbc")
+        Dim menu = My.MyProject.Forms.frmEligeOpc
+        menu.Show()
+        Bombear()
+        Assert.Contains("Error al conectar con base de datos", Mensajes(0))
+        Assert.DoesNotContain(Mensajes, Function(m) m.StartsWith("Excepción|"))
+        Assert.True(menu.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub CompLogin_GuardaElTicketEnTrozosYLoReusaMientrasNoVence()
         If Padre() Then Return
         Iniciar()
@@ -212,6 +225,18 @@ Public Class ProgramaTests
         Assert.StartsWith("Código10016 - Detalle: El numero o fecha del comprobante no se corresponde con el proximo a autorizar.", det("motivo"))
         Assert.Equal("", Leer("SELECT cae FROM comp_vta WHERE cod_vta = '000003'")(0)("cae"))
         Assert.Equal({"0", "1"}, {My.MyProject.Forms.frmErrView.lbA.Text, My.MyProject.Forms.frmErrView.lbR.Text})
+    End Sub
+
+    <Fact>
+    Public Sub Tramitar_FiltraPeriodosDeDosAnios()
+        If Padre("UPDATE comp_vta SET per_impu = '02-2026'; UPDATE comp_vta SET per_impu = '12-2025' WHERE cod_vta = '000001'; UPDATE comp_vta SET per_impu = '01-2026' WHERE cod_vta = '000003';") Then Return
+        Elegir(0)
+        With My.MyProject.Forms.frmFEAuthRequest
+            .mtbPeriodoIni.Text = "12-2025"
+            .mtbPeriodoFin.Text = "01-2026"
+            .cmdFiltrar.PerformClick()
+            Assert.Equal({"A", "B"}, .dsMain.Tables("Factura").Rows.Cast(Of DataRow).Select(Function(r) r("letra")))
+        End With
     End Sub
 
     <Fact>
