@@ -3,7 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 stubs/afip/stop.sh
-dotnet build 002_WebServiceAFIP/src/WebServiceAFIP.vbproj
+dotnet build FacturaElectronica/src/WebServiceAFIP.vbproj
 stubs/afip/start.sh
 DIR=$(mktemp -d /tmp/facturacion.XXXXXX)
 mkdir -p "$DIR/bases"
@@ -11,4 +11,4 @@ sed "s|CERTPATH|$PWD/stubs/afip/firma.p12|" stubs/vfpoledb/correo.sql | sqlite3 
 echo "Datos: $DIR/"
 export LANG=es_AR.UTF-8
 X=""; [ -n "${DISPLAY:-}" ] || X="xvfb-run -a"
-exec stubs/afip/with-hosts.sh $X mono 002_WebServiceAFIP/src/bin/Debug/net48/FacturaElectronica.exe "$DIR/"
+exec stubs/afip/with-hosts.sh $X mono FacturaElectronica/src/bin/Debug/net48/FacturaElectronica.exe "$DIR/"
