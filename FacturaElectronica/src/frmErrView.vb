@@ -5,13 +5,13 @@ Public Class frmErrView
     Public trm_ok As Integer
     Public trm_nook As Integer
 
-    Private Sub frmEligeOpc_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmErrView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Runs on every close path, including the title-bar button, so the request window is
         ' always re-enabled.
         My.Forms.frmFEAuthRequest.Enabled = True
     End Sub
 
-    Private Sub frmEligeOpc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmErrView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Set before DataSource so only the designer columns are shown.
         grdTrm.AutoGenerateColumns = False

@@ -6,7 +6,7 @@ Public Class frmFEAuthRequest
         frmEligeOpc.Show()
     End Sub
 
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFEAuthRequest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim wSql As String
 
         '\\ Parámetros
@@ -409,15 +409,15 @@ Public Class frmFEAuthRequest
             If VarYProc.Ws_ConcComp = 2 Or VarYProc.Ws_ConcComp = 3 Then
                 FeDetReqRow.FchServDesde = sAnioPerImp + sMesPerImp + "01"
 
-                Dim Wdata1 As Date
+                Dim WFchServHasta As Date
 
                 If Val(sMesPerImp) = 12 Then
-                    Wdata1 = New Date(Val(sAnioPerImp) + 1, 1, 1).AddDays(-1)
+                    WFchServHasta = New Date(Val(sAnioPerImp) + 1, 1, 1).AddDays(-1)
                 Else
-                    Wdata1 = New Date(Val(sAnioPerImp), Val(sMesPerImp) + 1, 1).AddDays(-1)
+                    WFchServHasta = New Date(Val(sAnioPerImp), Val(sMesPerImp) + 1, 1).AddDays(-1)
                 End If
 
-                FeDetReqRow.FchServHasta = Wdata1.ToString("yyyyMMdd")
+                FeDetReqRow.FchServHasta = WFchServHasta.ToString("yyyyMMdd")
                 FeDetReqRow.FchVtoPago = CDate(WRows(I)("f_vto")).ToString("yyyyMMdd")
             End If
 
@@ -467,17 +467,17 @@ Public Class frmFEAuthRequest
             'Lleno la matriz con todos los tributos del Comprobante
             If FeDetReqRow.ImpTrib <> 0 Then
                 Dim J As Integer = 0
-                Dim ArrayTemp As Integer = 0
+                Dim CantTributos As Integer = 0
                 If Not WRows(I)("iibb") + WRows(I)("spro") = 0 Then
-                    ArrayTemp += 1
+                    CantTributos += 1
                     If Not WRows(I)("iibb") = 0 And Not WRows(I)("spro") = 0 And WRows(I)("iibb_alic") <> WRows(I)("perc_spro") Then
-                        ArrayTemp += 1
+                        CantTributos += 1
                     End If
                 End If
-                If Not WRows(I)("perc_iva") = 0 Then ArrayTemp += 1
-                If Not WRows(I)("oimp") = 0 Then ArrayTemp += 1
+                If Not WRows(I)("perc_iva") = 0 Then CantTributos += 1
+                If Not WRows(I)("oimp") = 0 Then CantTributos += 1
 
-                Dim ArrayTributos(ArrayTemp - 1) As WSFEv2.Tributo
+                Dim ArrayTributos(CantTributos - 1) As WSFEv2.Tributo
                 Dim TotalBaseImpIIBB As Double = 0
                 Dim Impuesto_sproAddic As Object = False
                 Dim Impuesto_sproIngresado As Boolean = False

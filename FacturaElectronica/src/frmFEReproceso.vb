@@ -57,7 +57,7 @@ Public Class frmFEReproceso
                                 Dim l_int_PtoVta As Integer
                                 Dim l_str_dsp As String
                                 Dim l_str_MsgErrs As String
-                                Dim l_str_QueHizo As String
+                                Dim l_str_FchVto As String
                                 Dim oAny As Object
                                 Dim oErr As WsError
                                 ' CompLogin runs before every query, and the call below passes
@@ -124,10 +124,10 @@ Public Class frmFEReproceso
                                         ' FchVto is read as eight characters in year, month, day
                                         ' order. The parts are joined with " - " inside the {^...}
                                         ' date literal of the UPDATE below.
-                                        l_str_QueHizo = objRes.ResultGet.FchVto.Substring(0, 4) & " - " & objRes.ResultGet.FchVto.Substring(4, 2) & " - " & objRes.ResultGet.FchVto.Substring(6, 2)
+                                        l_str_FchVto = objRes.ResultGet.FchVto.Substring(0, 4) & " - " & objRes.ResultGet.FchVto.Substring(4, 2) & " - " & objRes.ResultGet.FchVto.Substring(6, 2)
                                         ' The WHERE clause repeats the lookup's three conditions,
                                         ' so only the rows found above are updated.
-                                        ExeCom.CommandText = "UPDATE comp_vta SET cae = '" & objRes.ResultGet.CodAutorizacion.Trim() & "', f_vtocae = {^" & l_str_QueHizo & "} WHERE ALLTRIM(tipo_comp) == '" & cmbTipoComp.SelectedItem.Trim & "' AND " & _
+                                        ExeCom.CommandText = "UPDATE comp_vta SET cae = '" & objRes.ResultGet.CodAutorizacion.Trim() & "', f_vtocae = {^" & l_str_FchVto & "} WHERE ALLTRIM(tipo_comp) == '" & cmbTipoComp.SelectedItem.Trim & "' AND " & _
                         "ALLTRIM(letra) == '" & cmbLetra.SelectedItem.Trim & "' AND " & _
                         "ALLTRIM(nro_comp) == '" & mtbNroCompIni.Text & "'"
                                         ExeCom.ExecuteNonQuery()

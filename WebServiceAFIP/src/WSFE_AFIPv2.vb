@@ -102,16 +102,16 @@ Public Class WSFE_AFIPv2
             objAutenticacion.Cuit = lngCuit
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_CAESolicitar()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "OBTENCION CAE"
+            oError.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
+            oError.strErrOri = "WSFE_AFIP.FE_CAESolicitar()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "OBTENCION CAE"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
 
@@ -174,16 +174,16 @@ Public Class WSFE_AFIPv2
             objRespuesta = objWsAFIP.FECAESolicitar(objAutenticacion, objSolicitud)
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
-            Error_Renamed.strErrOri = "WSFEX_AFIP.FE_CAESolicitar()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "OBTENCION CAE"
+            oError.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
+            oError.strErrOri = "WSFEX_AFIP.FE_CAESolicitar()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "OBTENCION CAE"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         'SI NO EXISTE ERROR DEVUELVO EL RESULTADO SINO INFORMO EL ERROR
@@ -251,16 +251,16 @@ Public Class WSFE_AFIPv2
             objAutenticacion.Cuit = lngCuit
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_CompConsultar()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA DATOS COMPROBANTE YA EMITIDO"
+            oError.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
+            oError.strErrOri = "WSFE_AFIP.FE_CompConsultar()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA DATOS COMPROBANTE YA EMITIDO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         Try
@@ -271,16 +271,16 @@ Public Class WSFE_AFIPv2
 
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_CompConsultar()"
-            Error_Renamed.strErrDet = "TIPO DE COMPROBANTE: " & intCbteTipo & " NRO. DE COMPROBANTE: " & lngCbteNro & " PTO. DE VENTA: " & intPtoVta & " " & ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA DATOS COMPROBANTE YA EMITIDO"
+            oError.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
+            oError.strErrOri = "WSFE_AFIP.FE_CompConsultar()"
+            oError.strErrDet = "TIPO DE COMPROBANTE: " & intCbteTipo & " NRO. DE COMPROBANTE: " & lngCbteNro & " PTO. DE VENTA: " & intPtoVta & " " & ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA DATOS COMPROBANTE YA EMITIDO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         ' The voucher is identified by type, number and point of sale together.
@@ -289,16 +289,16 @@ Public Class WSFE_AFIPv2
             objRespuesta = objWsAFIP.FECompConsultar(objAutenticacion, objSolicitud)
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_CompConsultar()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA DATOS COMPROBANTE YA EMITIDO"
+            oError.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
+            oError.strErrOri = "WSFE_AFIP.FE_CompConsultar()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA DATOS COMPROBANTE YA EMITIDO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         'SI NO EXISTE ERROR DEVUELVO EL RESULTADO SINO INFORMO EL ERROR
@@ -359,16 +359,16 @@ Public Class WSFE_AFIPv2
             objAutenticacion.Cuit = lngCuit
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_ParamGetPtosVenta()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA PUNTOS DE VENTAS ASIGNADO"
+            oError.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
+            oError.strErrOri = "WSFE_AFIP.FE_ParamGetPtosVenta()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA PUNTOS DE VENTAS ASIGNADO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         Try
@@ -376,16 +376,16 @@ Public Class WSFE_AFIPv2
             objRespuesta = objWsAFIP.FEParamGetPtosVenta(objAutenticacion)
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_ParamGetPtosVenta()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA PUNTOS DE VENTAS ASIGNADO"
+            oError.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
+            oError.strErrOri = "WSFE_AFIP.FE_ParamGetPtosVenta()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA PUNTOS DE VENTAS ASIGNADO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         'SI NO EXISTE ERROR DEVUELVO EL RESULTADO SINO INFORMO EL ERROR
@@ -445,16 +445,16 @@ Public Class WSFE_AFIPv2
             objAutenticacion.Cuit = lngCuit
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_CompUltimoAutorizado()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA ULTIMO COMPROBANTE TRAMITADO"
+            oError.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
+            oError.strErrOri = "WSFE_AFIP.FE_CompUltimoAutorizado()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA ULTIMO COMPROBANTE TRAMITADO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         ' The service call takes the point of sale before the voucher type, the reverse of the
@@ -464,16 +464,16 @@ Public Class WSFE_AFIPv2
             objRespuesta = objWsAFIP.FECompUltimoAutorizado(objAutenticacion, intPtoVta, intCbteTipo)
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_CompUltimoAutorizado()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA ULTIMO COMPROBANTE TRAMITADO"
+            oError.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
+            oError.strErrOri = "WSFE_AFIP.FE_CompUltimoAutorizado()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA ULTIMO COMPROBANTE TRAMITADO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         'SI NO EXISTE ERROR DEVUELVO EL RESULTADO SINO INFORMO EL ERROR
@@ -511,16 +511,16 @@ Public Class WSFE_AFIPv2
             objRespuesta = objWsAFIP.FEDummy()
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_Dummy()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "VERIFICACION DEL ESTADO DEL SERVICIO"
+            oError.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
+            oError.strErrOri = "WSFE_AFIP.FE_Dummy()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "VERIFICACION DEL ESTADO DEL SERVICIO"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         ' Errors is not inspected here; any response that arrives without an exception is returned
@@ -564,16 +564,16 @@ Public Class WSFE_AFIPv2
             objAutenticacion.Cuit = lngCuit
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_ParamGetTiposCbte()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA TIPOS DE COMPROBANTES"
+            oError.strErrDsc = "INCONVENIENTE INCIALIZACION DE ARGUMENTOS"
+            oError.strErrOri = "WSFE_AFIP.FE_ParamGetTiposCbte()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA TIPOS DE COMPROBANTES"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         ' Any exception from the call is returned as a WsError instead of being thrown.
@@ -582,16 +582,16 @@ Public Class WSFE_AFIPv2
             objRespuesta = objWsAFIP.FEParamGetTiposCbte(objAutenticacion)
         Catch ex As Exception
             'DEFINO ERROR
-            Dim Error_Renamed As New WsError
+            Dim oError As New WsError
 
             'LE INDICO LAS PROPIEDADES
-            Error_Renamed.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
-            Error_Renamed.strErrOri = "WSFE_AFIP.FE_ParamGetTiposCbte()"
-            Error_Renamed.strErrDet = ex.Message.ToUpper
-            Error_Renamed.strErrOper = "CONSULTA TIPOS DE COMPROBANTES"
+            oError.strErrDsc = "INCONVENIENTE SOLICITUD METODO"
+            oError.strErrOri = "WSFE_AFIP.FE_ParamGetTiposCbte()"
+            oError.strErrDet = ex.Message.ToUpper
+            oError.strErrOper = "CONSULTA TIPOS DE COMPROBANTES"
 
             'DEVUELVO EL ERROR
-            Return Error_Renamed
+            Return oError
         End Try
 
         'SI NO EXISTE ERROR DEVUELVO EL RESULTADO SINO INFORMO EL ERROR
