@@ -291,7 +291,7 @@ Public Class frmFEAuthRequest
                 End If
             End If
 
-            If CStr(CStr(WFila("tipo_comp")).Trim()) = "Factura de Crédito MiPyME" And VarYProc.Rfc_cbu = String.Empty And Not wDescripAux.Contains(" - Para tramitar comprobantes del tipo Factura de Crédito MiPyME es necesario completar el campo CBU presente en la solapa Datos Impositivos, agrupamiento Régimen de Factura de crédito MiPyME, parámetros") Then
+            If CStr(WFila("tipo_comp")).Trim() = "Factura de Crédito MiPyME" And VarYProc.Rfc_cbu = String.Empty And Not wDescripAux.Contains(" - Para tramitar comprobantes del tipo Factura de Crédito MiPyME es necesario completar el campo CBU presente en la solapa Datos Impositivos, agrupamiento Régimen de Factura de crédito MiPyME, parámetros") Then
                 wDescripAux += " - Para tramitar comprobantes del tipo Factura de Crédito MiPyME es necesario completar el campo CBU presente en la solapa Datos Impositivos, agrupamiento Régimen de Factura de crédito MiPyME, parámetros" + vbLf + vbCr
             End If
 

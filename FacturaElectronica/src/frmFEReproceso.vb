@@ -116,7 +116,7 @@ Public Class frmFEReproceso
                                     ' This rebuilds the number in the mask's layout from the
                                     ' response. Point of sale 3 and number 1234 become
                                     ' "0003-00001234".
-                                    l_str_dsp = objRes.ResultGet.PtoVta.ToString.Trim.PadLeft(4, "0") & "-" & DirectCast(objRes.ResultGet, FEDetRequest).CbteDesde.ToString().Trim.PadLeft(8, "0")
+                                    l_str_dsp = objRes.ResultGet.PtoVta.ToString.Trim.PadLeft(4, "0") & "-" & objRes.ResultGet.CbteDesde.ToString().Trim.PadLeft(8, "0")
                                     ' Only a result of "A" stores the code and expiry date. Any
                                     ' other result lists the service's observations and leaves the
                                     ' row unchanged.

@@ -144,7 +144,6 @@ Public Class WSFE_AFIPv2
         ' Vouchers are copied in enumeration order, so the detail array keeps the caller's order.
         For Each objComprobante As WSFEv2.FECAEDetRequest In iComprobantes
             Try
-                arrComprobantes(indiceComprobante) = New WSFEv2.FECAEDetRequest
                 arrComprobantes(indiceComprobante) = objComprobante
                 indiceComprobante += 1
             Catch ex As Exception
